@@ -46,7 +46,7 @@ Public Class clsPluginSettings_IBS_Stock
     End Sub
 
     Private K_QtyReachedMinReorderLevelColour_Default As Color = Color.PaleGreen
-    <System.ComponentModel.Description("The Colour to be used when the Physical Quantity is zero. Make Transparent to disable this feature.")>
+    <System.ComponentModel.Description("The Colour to be used when the Physical Quantity has reached the minimum reorder level. Make Transparent to disable this feature.")>
     <XmlElement(GetType(J2.XmlColor))>
     Public Property QtyReachedMinReorderLevelColour As Color = K_QtyReachedMinReorderLevelColour_Default
     Public Function ShouldSerializeQtyReachedMinReorderLevelColour() As Boolean

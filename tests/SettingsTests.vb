@@ -33,4 +33,21 @@ Public Class SettingsTests
         Assert.Equal(Color.PaleGreen, D.QtyReachedMinReorderLevelColour)
     End Sub
 
+    <Fact>
+    Public Sub PropertyGrid_ResetsAndMarksNonDefaultValues()
+        Dim S As New clsPluginSettings_IBS_Stock
+        Dim P = TypeDescriptor.GetProperties(S)
+
+        P("QtyZeroColour").SetValue(S, Color.Blue)
+        Assert.True(P("QtyZeroColour").ShouldSerializeValue(S))
+        P("QtyZeroColour").ResetValue(S)
+        Assert.Equal(Color.Coral, S.QtyZeroColour)
+        Assert.False(P("QtyZeroColour").ShouldSerializeValue(S))
+        Assert.Contains("minimum reorder level", P("QtyReachedMinReorderLevelColour").Description)
+
+        S.Enabled = False
+        P("Enabled").ResetValue(S)
+        Assert.True(S.Enabled)
+    End Sub
+
 End Class
